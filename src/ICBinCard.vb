@@ -614,6 +614,12 @@ Public Class ICBinCard
             MsgBox("No Data Exist to Export!")
             Exit Sub
         Else
+            ' The report's HTML table, saved as .xls, opens in Excel.
+            Dim dlg As New SaveFileDialog
+            dlg.Filter = "Excel Files (*.xls)|*.xls"
+            If dlg.ShowDialog() = DialogResult.OK Then
+                IO.File.WriteAllText(dlg.FileName, ConvertToHtmlFile())
+            End If
         End If
     End Sub
 
@@ -667,6 +673,7 @@ Public Class ICBinCard
         Dim sColStr0, sColStryr, sCmpName0 As String
         Dim sHtmlCode As StringBuilder
         Dim ddr As DataRow
+        Dim x As Integer
 
         sHtmlCode = New StringBuilder
 
@@ -727,7 +734,7 @@ Public Class ICBinCard
                             If Len(Trim(DataGridView1.Rows(x).Cells(c).Value)) <= 0 Then
                                 sHtmlCode.Append("&nbsp")
                             Else
-                                sHtmlCode.Append(Format(DataGridView1.Rows(x).Cells(c).Value, "dd-MM-yyyy"))
+                                sHtmlCode.Append(Format(CDate(DataGridView1.Rows(x).Cells(c).Value), "dd-MM-yyyy"))
                             End If
                         End If
                         sHtmlCode.Append("</td>")
@@ -770,9 +777,6 @@ Public Class ICBinCard
 
         sHtmlCode.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
         sHtmlCode.Append("Total : ")
-        sHtmlCode.Append("</td>")
-
-        sHtmlCode.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         sHtmlCode.Append("</td>")
 
         sHtmlCode.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
