@@ -13,7 +13,6 @@ Public Module ModGlobal
     Public sDTDefaultFMT, sDtQuery, sYearTag, sbranlist As String
     Public mdatefm, mdateto As Date
     Public dsnCompType, dsnCompStr As String
-    Private mQuery As String
 
     ''' <summary>
     ''' Starts the Bin Card; an item code on the command line is loaded at once.
@@ -70,8 +69,8 @@ Public Module ModGlobal
     ''' the current value when the dialog is closed without a pick.
     ''' </summary>
     Public Function HelpShow(ByVal sField As String, ByVal sFormName As String, ByVal sValue As String, ByVal sReturn As String, ByVal sBranch As String, ByVal sExtra As String) As String
-        mQuery = "select itemcode,itemdesc from icitems" & sYearTag & " where (iscancel is null or iscancel<=0) order by itemcode"
-        Dim row As DataGridViewRow = ShowGrid("Items", getdata(dsnCompType, dsnCompStr, mQuery))
+        Dim sQuery As String = "select itemcode,itemdesc from icitems" & sYearTag & " where (iscancel is null or iscancel<=0) order by itemcode"
+        Dim row As DataGridViewRow = ShowGrid("Items", getdata(dsnCompType, dsnCompStr, sQuery))
         If row Is Nothing Then Return sValue
         Return row.Cells(sReturn).Value
     End Function
@@ -87,10 +86,10 @@ Public Module ModGlobal
     ''' Shows the lines of one voucher, read-only.
     ''' </summary>
     Public Sub ShowSourceDoc(ByVal nBranch As Decimal, ByVal sVochType As String, ByVal sVochNo As String)
-        mQuery = "select a.vochdate,a.itemcode,b.itemdesc,a.locacode,a.qty,a.qtydsp from ictran" & sYearTag & " a "
-        mQuery = mQuery & "left join icitems" & sYearTag & " b on b.itemcode=a.itemcode "
-        mQuery = mQuery & "where a.brancode=@brancode and a.vochtype=@vochtype and a.vochno=@vochno"
-        ShowGrid(sVochType & " " & sVochNo, getdata(dsnCompType, dsnCompStr, mQuery, New MySqlParameter("@brancode", nBranch), New MySqlParameter("@vochtype", sVochType), New MySqlParameter("@vochno", sVochNo)))
+        Dim sQuery As String = "select a.vochdate,a.itemcode,b.itemdesc,a.locacode,a.qty,a.qtydsp from ictran" & sYearTag & " a "
+        sQuery = sQuery & "left join icitems" & sYearTag & " b on b.itemcode=a.itemcode "
+        sQuery = sQuery & "where a.brancode=@brancode and a.vochtype=@vochtype and a.vochno=@vochno"
+        ShowGrid(sVochType & " " & sVochNo, getdata(dsnCompType, dsnCompStr, sQuery, New MySqlParameter("@brancode", nBranch), New MySqlParameter("@vochtype", sVochType), New MySqlParameter("@vochno", sVochNo)))
     End Sub
 
     ''' <summary>
