@@ -2,9 +2,9 @@
 # Loads a fresh test database, builds the tests and runs them under Xvfb.
 set -e
 cd "$(dirname "$0")/.."
-command -v mariadb >/dev/null && mariadb -e 'DROP DATABASE IF EXISTS bincard_test' 2>/dev/null || true
 bash setup.sh bincard_test
-mariadb bincard_test < tests/data.sql
+mariadb -e 'DROP DATABASE bincard_test; CREATE DATABASE bincard_test'
+cat src/schema.sql tests/data.sql | mariadb bincard_test
 dotnet build tests -c Release -v q -nologo -clp:ErrorsOnly
 RUNNER="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 set +e
