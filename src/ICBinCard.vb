@@ -309,7 +309,7 @@ Public Class ICBinCard
         End If
 
         mQuery = mQuery & ") dt "
-        mQuery = mQuery & "order by dt.brancode,dt.vochdate,dt.vochtype,dt.vochno "
+        mQuery = mQuery & "order by dt.brancode,dt.vochdate,dt.vochtype<>'OP',dt.vochtype,dt.vochno "
 
         dtTable = New DataTable("RptTable")
         dtTable = getdata(dsnCompType, dsnCompStr, mQuery)
@@ -320,8 +320,8 @@ Public Class ICBinCard
 
         iBalInput = 0
         ' One running balance covers every row in query order and is not reset when the branch
-        ' changes. Rows are sorted by branch, then date, type and number, so each branch's lines
-        ' carry on from the previous branch's figure.
+        ' changes. Rows are sorted by branch, then date (the opening first), type and number, so
+        ' each branch's lines carry on from the previous branch's figure.
         For Each DtRow As DataRow In dtTable.Rows
             iBalInput = iBalInput + IIf(IsDBNull(DtRow.Item("drqty")), 0, Val(DtRow.Item("drqty")))
             iBalInput = iBalInput - IIf(IsDBNull(DtRow.Item("crqty")), 0, Val(DtRow.Item("crqty")))
@@ -391,7 +391,7 @@ Public Class ICBinCard
         Dim dba, dbi As DataTable
 
         ' This takes the MAX over codes below the current one. At the first such item it returns
-        ' NULL, and the code field becomes empty.
+        ' NULL, and the code field keeps the current item.
         mQuery = "Select max(itemcode) as itemcode "
         mQuery = mQuery & "from ictran" & sYearTag & " "
         mQuery = mQuery & "where (iscancel is null or iscancel<=0) and stcktran>=1 "
@@ -401,7 +401,7 @@ Public Class ICBinCard
         End If
         dba = getdata(dsnCompType, dsnCompStr, mQuery)
         If dba.Rows.Count >= 1 Then
-            itemcode.Text = IIf(IsDBNull(dba.Rows(0).Item("itemcode")), "", dba.Rows(0).Item("itemcode"))
+            itemcode.Text = IIf(IsDBNull(dba.Rows(0).Item("itemcode")), itemcode.Text, dba.Rows(0).Item("itemcode"))
         End If
 
         mQuery = "Select itemcode,itemdesc from icitems" & sYearTag & " "
@@ -421,7 +421,7 @@ Public Class ICBinCard
 
         Dim dba, dbi As DataTable
 
-        ' At the last item MIN returns NULL, and the code field becomes empty.
+        ' At the last item MIN returns NULL, and the code field keeps the current item.
         mQuery = "Select min(itemcode) as itemcode "
         mQuery = mQuery & "from ictran" & sYearTag & " "
         mQuery = mQuery & "where (iscancel is null or iscancel<=0) and stcktran>=1 "
@@ -431,7 +431,7 @@ Public Class ICBinCard
         End If
         dba = getdata(dsnCompType, dsnCompStr, mQuery)
         If dba.Rows.Count >= 1 Then
-            itemcode.Text = IIf(IsDBNull(dba.Rows(0).Item("itemcode")), "", dba.Rows(0).Item("itemcode"))
+            itemcode.Text = IIf(IsDBNull(dba.Rows(0).Item("itemcode")), itemcode.Text, dba.Rows(0).Item("itemcode"))
         End If
 
         mQuery = "Select itemcode,itemdesc from icitems" & sYearTag & " "
@@ -588,6 +588,7 @@ Public Class ICBinCard
                 With rptfrm
                     .WebBrowser1.DocumentText = sHTML
                     .ShowDialog()
+                    .Dispose()
                 End With
                 Exit Sub
 
@@ -696,7 +697,7 @@ Public Class ICBinCard
 
         sHtmlCode.Append("<center><h1>" & scompnameprint & "</center></h1>")
         sHtmlCode.Append("<center><h3>Bin Card</center></h3>")
-        sHtmlCode.Append("<center><h3>For the Period : " & Format(datefm.Value, sDTDefaultFMT) & " - " & Format(dateto.Value, sDTDefaultFMT) & "</center></h3>")
+        sHtmlCode.Append("<center><h3>For the Period : " & Format(mdatefm, sDTDefaultFMT) & " - " & Format(mdateto, sDTDefaultFMT) & "</center></h3>")
         sHtmlCode.Append("<br />")
         sHtmlCode.Append("<center><h3>Item : " & itemcode.Text & " - " & itemdesc.Text & "</center></h3>")
         sHtmlCode.Append("<br />")

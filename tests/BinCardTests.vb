@@ -124,6 +124,7 @@ Public Class BinCardTests
         Open()
         frm.itemcode.Text = "A001"
         frm.BranAll.PerformClick()
+        frm.datefm.Value = #12/2/2026#
         frm.cmdShowReport.PerformClick()
         Assert.Equal({"OPENING", "G2", "S2", "G3"}, Col("vochno"))
         Assert.Equal({"70", "50", "0", "10"}, Col("drqty"))
