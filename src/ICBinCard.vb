@@ -54,7 +54,7 @@ Public Class ICBinCard
         End Select
     End Function
 
-    Private Sub GLGenldgr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ICBinCard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim smod, sname, sversion, sRepName, sacgrpcode As String
         Dim dba, dba1 As DataTable
         Dim i As Integer
@@ -106,7 +106,7 @@ Public Class ICBinCard
 
     End Sub
 
-    Private Sub h_itemcdfm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_itemcode.Click
+    Private Sub h_itemcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_itemcode.Click
         itemcode.Text = HelpShow("itemcode", MyBase.Name, itemcode.Text, "itemcode", sBranCode, "")
         itemdesc.Text = ""
         refitemcode.Text = ""
@@ -124,7 +124,7 @@ Public Class ICBinCard
         itemcode.Focus()
     End Sub
 
-    Private Sub itemcdfm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles itemcode.KeyDown
+    Private Sub itemcode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles itemcode.KeyDown
         Select Case e.KeyCode
             Case Keys.F2
                 itemcode.Text = HelpShow("itemcode", MyBase.Name, itemcode.Text, "itemcode", sBranCode, "")
@@ -492,7 +492,7 @@ Public Class ICBinCard
         ShowLedger()
     End Sub
 
-    Private Sub itemcdfm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles itemcode.LostFocus
+    Private Sub itemcode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles itemcode.LostFocus
         Dim dbi As DataTable
 
         mQuery = "Select itemcode,itemdesc from icitems" & sYearTag & " "
@@ -504,7 +504,7 @@ Public Class ICBinCard
         End If
     End Sub
 
-    Private Sub itemcdfm_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles itemcode.TextChanged
+    Private Sub itemcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles itemcode.TextChanged
         Dim dbi As DataTable
 
         ' This runs a query on every keystroke. When no live item matches, itemdesc keeps its
@@ -602,11 +602,11 @@ Public Class ICBinCard
         Me.Close()
     End Sub
 
-    Private Sub GenLedgr_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub ICBinCard_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub itemcdfm_desc_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub itemdesc_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
 
