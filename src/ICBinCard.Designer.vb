@@ -30,8 +30,8 @@ Partial Class ICBinCard
         Me.Label3 = New System.Windows.Forms.Label()
         Me.tclose = New System.Windows.Forms.TextBox()
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
-        Me.GeneralLedgerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CompanyProfileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExportToExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.ExitToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -41,7 +41,7 @@ Partial Class ICBinCard
         Me.cmdPrnt = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.cmdExt = New System.Windows.Forms.ToolStripButton()
-        Me.PanelAcct = New System.Windows.Forms.Panel()
+        Me.PanelCriteria = New System.Windows.Forms.Panel()
         Me.BranDefault = New System.Windows.Forms.Button()
         Me.BranAll = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -66,7 +66,7 @@ Partial Class ICBinCard
         Me.Panel1.SuspendLayout()
         Me.MenuStrip.SuspendLayout()
         Me.ToolStrip.SuspendLayout()
-        Me.PanelAcct.SuspendLayout()
+        Me.PanelCriteria.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -164,7 +164,7 @@ Partial Class ICBinCard
         'MenuStrip
         '
         Me.MenuStrip.BackColor = System.Drawing.Color.Lavender
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GeneralLedgerToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
         Me.MenuStrip.Padding = New System.Windows.Forms.Padding(8, 2, 0, 2)
@@ -172,18 +172,18 @@ Partial Class ICBinCard
         Me.MenuStrip.TabIndex = 314
         Me.MenuStrip.Text = "MenuStrip"
         '
-        'GeneralLedgerToolStripMenuItem
+        'FileToolStripMenuItem
         '
-        Me.GeneralLedgerToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CompanyProfileToolStripMenuItem, Me.ToolStripSeparator8, Me.ExitToolStripMenuItem2})
-        Me.GeneralLedgerToolStripMenuItem.Name = "GeneralLedgerToolStripMenuItem"
-        Me.GeneralLedgerToolStripMenuItem.Size = New System.Drawing.Size(44, 24)
-        Me.GeneralLedgerToolStripMenuItem.Text = "&File"
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportToExcelToolStripMenuItem, Me.ToolStripSeparator8, Me.ExitToolStripMenuItem2})
+        Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
+        Me.FileToolStripMenuItem.Size = New System.Drawing.Size(44, 24)
+        Me.FileToolStripMenuItem.Text = "&File"
         '
-        'CompanyProfileToolStripMenuItem
+        'ExportToExcelToolStripMenuItem
         '
-        Me.CompanyProfileToolStripMenuItem.Name = "CompanyProfileToolStripMenuItem"
-        Me.CompanyProfileToolStripMenuItem.Size = New System.Drawing.Size(177, 24)
-        Me.CompanyProfileToolStripMenuItem.Text = "Export to Excel"
+        Me.ExportToExcelToolStripMenuItem.Name = "ExportToExcelToolStripMenuItem"
+        Me.ExportToExcelToolStripMenuItem.Size = New System.Drawing.Size(177, 24)
+        Me.ExportToExcelToolStripMenuItem.Text = "Export to Excel"
         '
         'ToolStripSeparator8
         '
@@ -253,36 +253,36 @@ Partial Class ICBinCard
         Me.cmdExt.Text = "&Close"
         Me.cmdExt.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
-        'PanelAcct
+        'PanelCriteria
         '
-        Me.PanelAcct.BackColor = System.Drawing.Color.White
-        Me.PanelAcct.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.PanelAcct.Controls.Add(Me.Label6)
-        Me.PanelAcct.Controls.Add(Me.refitemcode)
-        Me.PanelAcct.Controls.Add(Me.BranDefault)
-        Me.PanelAcct.Controls.Add(Me.BranAll)
-        Me.PanelAcct.Controls.Add(Me.Label4)
-        Me.PanelAcct.Controls.Add(Me.RadioButton2)
-        Me.PanelAcct.Controls.Add(Me.RadioButton1)
-        Me.PanelAcct.Controls.Add(Me.BLast)
-        Me.PanelAcct.Controls.Add(Me.BFirst)
-        Me.PanelAcct.Controls.Add(Me.BForward)
-        Me.PanelAcct.Controls.Add(Me.BBack)
-        Me.PanelAcct.Controls.Add(Me.BranchList)
-        Me.PanelAcct.Controls.Add(Me.Label2)
-        Me.PanelAcct.Controls.Add(Me.dateto)
-        Me.PanelAcct.Controls.Add(Me.Label1)
-        Me.PanelAcct.Controls.Add(Me.datefm)
-        Me.PanelAcct.Controls.Add(Me.itemdesc)
-        Me.PanelAcct.Controls.Add(Me.h_itemcode)
-        Me.PanelAcct.Controls.Add(Me.Label5)
-        Me.PanelAcct.Controls.Add(Me.itemcode)
-        Me.PanelAcct.Dock = System.Windows.Forms.DockStyle.Top
-        Me.PanelAcct.Location = New System.Drawing.Point(0, 71)
-        Me.PanelAcct.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
-        Me.PanelAcct.Name = "PanelAcct"
-        Me.PanelAcct.Size = New System.Drawing.Size(1251, 122)
-        Me.PanelAcct.TabIndex = 316
+        Me.PanelCriteria.BackColor = System.Drawing.Color.White
+        Me.PanelCriteria.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.PanelCriteria.Controls.Add(Me.Label6)
+        Me.PanelCriteria.Controls.Add(Me.refitemcode)
+        Me.PanelCriteria.Controls.Add(Me.BranDefault)
+        Me.PanelCriteria.Controls.Add(Me.BranAll)
+        Me.PanelCriteria.Controls.Add(Me.Label4)
+        Me.PanelCriteria.Controls.Add(Me.RadioButton2)
+        Me.PanelCriteria.Controls.Add(Me.RadioButton1)
+        Me.PanelCriteria.Controls.Add(Me.BLast)
+        Me.PanelCriteria.Controls.Add(Me.BFirst)
+        Me.PanelCriteria.Controls.Add(Me.BForward)
+        Me.PanelCriteria.Controls.Add(Me.BBack)
+        Me.PanelCriteria.Controls.Add(Me.BranchList)
+        Me.PanelCriteria.Controls.Add(Me.Label2)
+        Me.PanelCriteria.Controls.Add(Me.dateto)
+        Me.PanelCriteria.Controls.Add(Me.Label1)
+        Me.PanelCriteria.Controls.Add(Me.datefm)
+        Me.PanelCriteria.Controls.Add(Me.itemdesc)
+        Me.PanelCriteria.Controls.Add(Me.h_itemcode)
+        Me.PanelCriteria.Controls.Add(Me.Label5)
+        Me.PanelCriteria.Controls.Add(Me.itemcode)
+        Me.PanelCriteria.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelCriteria.Location = New System.Drawing.Point(0, 71)
+        Me.PanelCriteria.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.PanelCriteria.Name = "PanelCriteria"
+        Me.PanelCriteria.Size = New System.Drawing.Size(1251, 122)
+        Me.PanelCriteria.TabIndex = 316
         '
         'BranDefault
         '
@@ -533,7 +533,7 @@ Partial Class ICBinCard
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1251, 700)
         Me.Controls.Add(Me.DataGridView1)
-        Me.Controls.Add(Me.PanelAcct)
+        Me.Controls.Add(Me.PanelCriteria)
         Me.Controls.Add(Me.ToolStrip)
         Me.Controls.Add(Me.MenuStrip)
         Me.Controls.Add(Me.Panel1)
@@ -548,8 +548,8 @@ Partial Class ICBinCard
         Me.MenuStrip.PerformLayout()
         Me.ToolStrip.ResumeLayout(False)
         Me.ToolStrip.PerformLayout()
-        Me.PanelAcct.ResumeLayout(False)
-        Me.PanelAcct.PerformLayout()
+        Me.PanelCriteria.ResumeLayout(False)
+        Me.PanelCriteria.PerformLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -562,8 +562,8 @@ Partial Class ICBinCard
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents tclose As System.Windows.Forms.TextBox
     Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
-    Friend WithEvents GeneralLedgerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CompanyProfileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ExitToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -573,7 +573,7 @@ Partial Class ICBinCard
     Friend WithEvents cmdPrnt As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cmdExt As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PanelAcct As System.Windows.Forms.Panel
+    Friend WithEvents PanelCriteria As System.Windows.Forms.Panel
     Friend WithEvents BLast As System.Windows.Forms.Button
     Friend WithEvents BFirst As System.Windows.Forms.Button
     Friend WithEvents BForward As System.Windows.Forms.Button

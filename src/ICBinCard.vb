@@ -610,7 +610,7 @@ Public Class ICBinCard
 
     End Sub
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         If DataGridView1.Rows.Count <= 0 Then
             MsgBox("No Data Exist to Export!")
             Exit Sub

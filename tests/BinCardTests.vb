@@ -239,7 +239,7 @@ Public Class BinCardTests
     <Fact>
     Public Sub ExportWritesTheLedgerToAnXlsFile()
         Open()
-        Assert.Equal("No Data Exist to Export!", MsgFrom(Sub() frm.CompanyProfileToolStripMenuItem.PerformClick()))
+        Assert.Equal("No Data Exist to Export!", MsgFrom(Sub() frm.ExportToExcelToolStripMenuItem.PerformClick()))
         frm.itemcode.Text = "A001"
         frm.cmdShowReport.PerformClick()
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "bincard-export.xls")
@@ -247,7 +247,7 @@ Public Class BinCardTests
         WithDialog(Sub(d)
                        d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                        d.AcceptButton.PerformClick()
-                   End Sub, Sub() frm.CompanyProfileToolStripMenuItem.PerformClick())
+                   End Sub, Sub() frm.ExportToExcelToolStripMenuItem.PerformClick())
         Dim text = IO.File.ReadAllText(file)
         Assert.Contains(">G2</td>", text)
         Assert.Contains(">S2</td>", text)
