@@ -10,10 +10,9 @@ Imports System.Drawing
 ''' </summary>
 Public Class ICBinCard
     Private misErrors As VariantType
-    Private mQuery, TmpQuery, mErrMessage As String
+    Private mQuery As String
     Private AlowAdd, AlowEdt, AlowDel, AlowPrnt As Boolean
     Private dtTable As DataTable
-    Private mitemcode As String
     Private AlowExport, AlowEmail As Boolean
 
     ''' <summary>
@@ -34,7 +33,7 @@ Public Class ICBinCard
         Select Case keyCode
             Case Keys.Enter
 
-                Dim obj As String = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Dim obj As String = Me.ActiveControl.GetType.Name.ToUpper
 
                 If obj = "TextBox".ToUpper Then
                     SendKeys.Send("{tab}")
@@ -55,8 +54,8 @@ Public Class ICBinCard
     End Function
 
     Private Sub ICBinCard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim smod, sname, sversion, sRepName, sacgrpcode As String
-        Dim dba, dba1 As DataTable
+        Dim sversion As String
+        Dim dba As DataTable
         Dim i As Integer
 
         Dim myFileVersionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
@@ -135,16 +134,12 @@ Public Class ICBinCard
     Private Sub cmdShowReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShowReport.Click
         Dim dba As DataTable
         Dim iocount As Integer
-        Dim iQtyInput, iQtyOutput, iBalInput As Object
-        Dim aa As Date, qq As Date
-        Dim sRepName As String
 
         mdatefm = datefm.Value
         mdateto = dateto.Value
 
         ' A limit of 0 turns this check off.
         If sReportLimitDays <> 0 Then
-            iocount = 0
             ' This counts the days from the start date to today, including both ends. Example:
             ' with a limit of 90 and a start 100 days ago, the count is 101. The start then moves
             ' to today minus 90, the end to 30 days after that, and nothing is shown.
@@ -162,14 +157,14 @@ Public Class ICBinCard
         ' sbranlist is rebuilt only here on this form. The navigation buttons therefore filter by
         ' the branches checked at the last Show, not by the current checks.
         sbranlist = ""
-        For Each iqty In BranchList.CheckedItems
+        For Each branitem In BranchList.CheckedItems
             If Len(Trim(sbranlist)) <> 0 Then
                 sbranlist = sbranlist & ","
             End If
             ' Only the first character of each entry is taken. Entries are built as "brancode -
             ' brandesc" in Load, so the IN list carries one-character codes, placed without
             ' quotes.
-            sbranlist = sbranlist & VB.Left(UCase(iqty.ToString), 1)
+            sbranlist = sbranlist & VB.Left(UCase(branitem.ToString), 1)
         Next
 
         If Len(Trim(sbranlist)) <= 0 Then
@@ -213,8 +208,7 @@ Public Class ICBinCard
     End Sub
 
     Private Sub ShowLedger()
-        Dim dba As DataTable
-        Dim iQtyInput, iQtyOutput, iBalInput As Double
+        Dim iBalInput As Double
 
         Me.Cursor = Cursors.AppStarting
 
@@ -311,7 +305,6 @@ Public Class ICBinCard
         mQuery = mQuery & ") dt "
         mQuery = mQuery & "order by dt.brancode,dt.vochdate,dt.vochtype<>'OP',dt.vochtype,dt.vochno "
 
-        dtTable = New DataTable("RptTable")
         dtTable = getdata(dsnCompType, dsnCompStr, mQuery)
 
         topen.Text = 0
@@ -580,7 +573,6 @@ Public Class ICBinCard
             ' Preview (1) and print (2) both open the same HTML viewer dialog.
             If destout = 1 Or destout = 2 Then
                 Me.Cursor = Cursors.AppStarting
-                sHTML = ""
                 sHTML = ConvertToHtmlFile()
                 Me.Cursor = Cursors.Default
 
@@ -669,11 +661,7 @@ Public Class ICBinCard
     ''' order, under their header texts.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim sHTML As String = ""
-        Dim DR0 As DataRow
-        Dim sColStr0, sColStryr, sCmpName0 As String
         Dim sHtmlCode As StringBuilder
-        Dim ddr As DataRow
         Dim x As Integer
 
         sHtmlCode = New StringBuilder
@@ -702,10 +690,6 @@ Public Class ICBinCard
         sHtmlCode.Append("<center><h3>Item : " & itemcode.Text & " - " & itemdesc.Text & "</center></h3>")
         sHtmlCode.Append("<br />")
 
-        sColStr0 = ""
-        sColStr0 = "ROWID,BRANCODE,VOCHTYPE,VOCHNO,VOCHDATE,LOCACODE,DRQTY,CRQTY,BALQTY"
-        sCmpName0 = ""
-        sCmpName0 = "ROWID,TRANNO,DRQTY,CRQTY,BALQTY"
 
         sHtmlCode.Append("<p class='ex1'>")
         sHtmlCode.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
@@ -814,9 +798,7 @@ Public Class ICBinCard
         sHtmlCode.Append("</body>")
         sHtmlCode.Append("</html>")
 
-        sHTML = sHtmlCode.ToString
-
-        Return sHTML
+        Return sHtmlCode.ToString
 
     End Function
 
