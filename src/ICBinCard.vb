@@ -690,7 +690,6 @@ Public Class ICBinCard
         sHtmlCode.Append("<center><h3>Item : " & itemcode.Text & " - " & itemdesc.Text & "</center></h3>")
         sHtmlCode.Append("<br />")
 
-
         sHtmlCode.Append("<p class='ex1'>")
         sHtmlCode.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
         sHtmlCode.Append("style='border: solid 1px blue; font-size: x-small;'>")
